@@ -1,0 +1,39 @@
+Namespace My
+
+    ' The program's settings. User-scoped values are saved by My.Settings.Save().
+    Partial Friend NotInheritable Class MySettings
+        Inherits Global.System.Configuration.ApplicationSettingsBase
+
+        Public Shared ReadOnly Property [Default]() As MySettings = CType(Synchronized(New MySettings()), MySettings)
+
+        <Global.System.Configuration.UserScopedSetting(), Global.System.Configuration.DefaultSettingValue("")> _
+        Public Property LognEmail() As String
+            Get
+                Return CType(Me("LognEmail"), String)
+            End Get
+            Set(ByVal value As String)
+                Me("LognEmail") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSetting(), Global.System.Configuration.DefaultSettingValue("")> _
+        Public Property LoginPass() As String
+            Get
+                Return CType(Me("LoginPass"), String)
+            End Get
+            Set(ByVal value As String)
+                Me("LoginPass") = value
+            End Set
+        End Property
+
+    End Class
+
+    <Global.Microsoft.VisualBasic.HideModuleName()> _
+    Friend Module MySettingsProperty
+        Friend ReadOnly Property Settings() As MySettings
+            Get
+                Return MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace
