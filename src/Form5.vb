@@ -35,7 +35,7 @@ Public Class Form5
             reqparm.Add("android", Android)
             reqparm.Add("blackberry", BlackBerry)
             reqparm.Add("windows", WindowsPhone)
-            e.Result = HttpUploadFile("https://www.vallerex.example/desktop.php", projectUrl, "file", "application/appy", reqparm)
+            e.Result = HttpUploadFile(My.Settings.BuildServerUrl, projectUrl, "file", "application/appy", reqparm)
         Catch ex As Exception
             MsgBox("Error: " + ex.Message)
         End Try

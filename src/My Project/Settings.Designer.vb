@@ -26,6 +26,13 @@ Namespace My
             End Set
         End Property
 
+        ' The build server that Form5 posts to; the program's .config can point it elsewhere.
+        <Global.System.Configuration.ApplicationScopedSetting(), Global.System.Configuration.DefaultSettingValue("https://www.vallerex.example/desktop.php")> _
+        Public ReadOnly Property BuildServerUrl() As String
+            Get
+                Return CType(Me("BuildServerUrl"), String)
+            End Get
+        End Property
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleName()> _
