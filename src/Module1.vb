@@ -1,22 +1,16 @@
 Module Module1
     ' Set by Sub Main from the command line; Form5 sends them to the build server.
     Public projectUrl As String = ""
-    Public iOS As String = "0"
-    Public Android As String = "0"
-    Public BlackBerry As String = "0"
-    Public WindowsPhone As String = "0"
+    Public iOS, Android, BlackBerry, WindowsPhone As String
 
     ' ValleRex.exe PROJECT-FILE [ios] [android] [blackberry] [windows]
     Public Sub Main(ByVal args As String())
         If args.Length > 0 Then projectUrl = args(0)
-        For Each platform As String In args.Skip(1)
-            Select Case platform.ToLower()
-                Case "ios" : iOS = "1"
-                Case "android" : Android = "1"
-                Case "blackberry" : BlackBerry = "1"
-                Case "windows" : WindowsPhone = "1"
-            End Select
-        Next
+        Dim platforms As List(Of String) = args.Skip(1).Select(Function(name) name.ToLower()).ToList()
+        iOS = If(platforms.Contains("ios"), "1", "0")
+        Android = If(platforms.Contains("android"), "1", "0")
+        BlackBerry = If(platforms.Contains("blackberry"), "1", "0")
+        WindowsPhone = If(platforms.Contains("windows"), "1", "0")
         Application.EnableVisualStyles()
         Application.Run(New Form5())
     End Sub
