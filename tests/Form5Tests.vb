@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-Imports Xunit
 Imports Settings = ValleRex.My.MySettings
 
 Public Class Form5Tests
